@@ -2,8 +2,6 @@
 ' SerialPort can't open a pseudo-terminal and never raises DataReceived. PortName is opened as a file
 ' in the working folder, so "COM3" is the null-modem link that stubs/nullmodem makes, and a background
 ' reader raises DataReceived when bytes arrive. Text is ASCII, as SerialPort's default.
-Imports System.Runtime.InteropServices
-
 Namespace Global.System.IO.Ports
 
     Public Class SerialDataReceivedEventArgs
@@ -66,14 +64,14 @@ Namespace Global.System.IO.Ports
             Return Directory.GetFiles(".", "COM*").Select(Function(F) Path.GetFileName(F)).Where(Function(F) F Like "COM#*" AndAlso IsNumeric(F.Substring(3))).ToArray()
         End Function
 
-        <StructLayout(LayoutKind.Sequential)>
+        <Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Sequential)>
         Private Structure PollFd
             Public Fd As Integer
             Public Events As Short
             Public Revents As Short
         End Structure
 
-        <DllImport("libc", SetLastError:=True)>
+        <Runtime.InteropServices.DllImport("libc")>
         Private Shared Function poll(ByRef fds As PollFd, ByVal nfds As UInteger, ByVal timeout As Integer) As Integer
         End Function
 
