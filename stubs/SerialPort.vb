@@ -61,7 +61,7 @@ Namespace Global.System.IO.Ports
         End Sub
 
         Public Shared Function GetPortNames() As String()
-            Return Directory.GetFiles(".", "COM*").Select(Function(F) Path.GetFileName(F)).Where(Function(F) F Like "COM#*" AndAlso IsNumeric(F.Substring(3))).ToArray()
+            Return Directory.GetFiles(".", "COM*").Select(Function(F) Path.GetFileName(F)).Where(Function(F) F Like "COM#*" AndAlso F.Substring(3).All(AddressOf Char.IsDigit)).ToArray()
         End Function
 
         <Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Sequential)>
