@@ -95,6 +95,7 @@ Public Class FormMain
                 ProgressBarAP.Visible = False
             End If
         Catch ex As Exception
+            If Not SerialPort2.IsOpen Then SerialPort1.Close()
             MsgBox(ex.Message, , "Serail port error")
         End Try
     End Sub
@@ -142,7 +143,7 @@ Public Class FormMain
                 If (mObject.GetPropertyValue("Status") <> "OK") Then I = 0
 
                 If (I > 0) Then
-                    L = InStr(Name, ")")
+                    L = InStr(I, Name, ")")
                     List.Add(Mid(Name, I + 1, L - I - 1) & "     " & Mid(Name, 1, I - 2))
                 End If
             Next

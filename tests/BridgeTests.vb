@@ -16,6 +16,20 @@ Public Class BridgeTests
                            WaitFor(Function() Ticks > Before)
                        End Sub
             Form.ComboBoxSC.SelectedIndex = 2
+            ' No cable on COM7: the error is shown, and neither port is left open for the next Start.
+            Form.ComboBoxAP.SelectedIndex = 6
+            Dim Shown As Boolean
+            Using Closer As New Timer With {.Interval = 100, .Enabled = True}
+                AddHandler Closer.Tick, Sub()
+                                            Dim Box = Application.OpenForms.OfType(Of Form).SingleOrDefault(Function(F) F.Text = "Serail port error")
+                                            Shown = Shown OrElse Box IsNot Nothing
+                                            Box?.Close()
+                                        End Sub
+                Form.ButtonStart.PerformClick()
+            End Using
+            Assert.True(Shown)
+            Assert.Equal("Start", Form.ButtonStart.Text)
+            Assert.False(Form.SerialPort1.IsOpen)
             Form.ComboBoxAP.SelectedIndex = 8
             Form.ButtonStart.PerformClick()
             Assert.Equal("Stop", Form.ButtonStart.Text)

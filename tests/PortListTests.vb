@@ -7,13 +7,14 @@ Public Class PortListTests
                 "Name" & vbTab & "Status",
                 "USB Serial Port (COM3)" & vbTab & "OK",
                 "Modem (COM12)" & vbTab & "OK",
+                "Serial Adapter (FTDI) (COM5)" & vbTab & "OK",
                 "Bluetooth Link (COM4)" & vbTab & "Error",
                 "Keyboard" & vbTab & "OK"})
             Dim Form = ShowMain()
             Form.ButtonGetCom.PerformClick()
             Dim Ports = Application.OpenForms.OfType(Of Form_Ports).Single()
             Assert.True(Ports.Visible)
-            Assert.Equal({"COM12     Modem", "COM3     USB Serial Port", "COM9"}, Ports.ListBox1.Items.Cast(Of String))
+            Assert.Equal({"COM12     Modem", "COM3     USB Serial Port", "COM5     Serial Adapter (FTDI)", "COM9"}, Ports.ListBox1.Items.Cast(Of String))
 
             ' Where WMI can't answer, the ports are listed by name alone.
             File.Delete(Path.Combine(Cables.Folder, "Win32_PnPEntity.txt"))
