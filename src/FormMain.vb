@@ -138,7 +138,7 @@ Public Class FormMain
             Dim c = s.Get()
 
             For Each mObject As ManagementObject In c
-                Dim Name As String = (mObject.GetPropertyValue("Name"))
+                Dim Name As String = mObject.GetPropertyValue("Name")
                 I = InStr(Name, "(COM")
                 If (mObject.GetPropertyValue("Status") <> "OK") Then I = 0
 
